@@ -1,14 +1,53 @@
+Imports System.IO
+Imports System.Threading
 Imports Xunit
 
 <Collection("App")>
 Public Class AppTests
+    Private Const JarPath = "files.example/d/sample/onetap.jar"
+
     <Fact>
     Public Sub StartShowsMainWindowWithCreditsAndControls()
         Using app As New RunningApp()
             For Each name In {"Onetap", "Credits :", "Sample Author \(Screenshare Team\)", "Sample Contributor", "Download", "Twitter", "Discord"}
                 app.WaitWindow(name)
             Next
-            Assert.False(app.App.HasExited)
+            Assert.False(app.App.Process.HasExited)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DownloadSavesTheJarWhereTheUserTypesAndShowsTheMessage()
+        Dim folder = Directory.CreateTempSubdirectory().FullName
+        Dim jar(4095) As Byte
+        Random.Shared.NextBytes(jar)
+        Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(folder, JarPath)))
+        File.WriteAllBytes(Path.Combine(folder, JarPath), jar)
+        Dim saved = Path.Combine(folder, "saved.jar")
+        Using host As New DownloadHost(folder), app As New RunningApp(host)
+            app.Click(app.WaitWindow("Download"))
+            ' The File name box, clicked into first: without a window manager nothing gives it focus.
+            app.Click(app.WaitWindow("Save As"), 309, 336)
+            app.Xdotool("type", "--delay", "20", saved)
+            app.Xdotool("key", "Return")
+            app.Click(app.WaitWindow("OK"))
+            Assert.Equal(jar, File.ReadAllBytes(saved))
+            Assert.Contains("GET http://" & JarPath, host.Printed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelInTheSaveDialogWritesNoFileAndAsksTheHostNothing()
+        Using host As New DownloadHost(Directory.CreateTempSubdirectory().FullName), app As New RunningApp(host)
+            app.Click(app.WaitWindow("Download"))
+            app.WaitWindow("Save As")
+            app.Click(app.WaitWindow("Cancel"))
+            RunningApp.WaitFor(Function() app.Shown("Save As") = "", "closed save dialog")
+            Thread.Sleep(2000)
+            Assert.Empty(Directory.GetFileSystemEntries(app.Folder))
+            Assert.DoesNotContain("GET", host.Printed)
+            Assert.Equal("", app.Shown("OK"))
+            Assert.False(app.App.Process.HasExited)
         End Using
     End Sub
 End Class

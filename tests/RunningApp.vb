@@ -1,4 +1,6 @@
 Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Text
 Imports System.Threading
 Imports Xunit
@@ -7,31 +9,22 @@ Imports Xunit
 Public Class AppCollection
 End Class
 
-' Runs the built App.exe under mono on an Xvfb display of its own and drives it with xdotool, as a user would.
-Public Class RunningApp
+' A started process whose standard output is kept; it is ended on Dispose.
+Public Class Running
     Implements IDisposable
 
-    Public Shared ReadOnly Root As String = FindRoot(AppContext.BaseDirectory)
-    Private Shared displayNumber As Integer = 150
-    Private ReadOnly display As String
-    Private ReadOnly xvfb As Process
-    Public ReadOnly App As Process
+    Public ReadOnly Process As Process
     Private ReadOnly output As New StringBuilder
 
-    Public Sub New()
-        display = ":" & Interlocked.Increment(displayNumber)
-        xvfb = Process.Start("Xvfb", display & " -screen 0 1024x768x24")
-        WaitFor(Function() File.Exists("/tmp/.X11-unix/X" & display.Substring(1)), "display " & display)
-        Dim start As New ProcessStartInfo("mono", Path.Combine(Root, "src/bin/Debug/net48/App.exe")) With {
-            .RedirectStandardOutput = True}
-        start.Environment("DISPLAY") = display
-        App = Process.Start(start)
-        AddHandler App.OutputDataReceived, Sub(s, e)
-                                               SyncLock output
-                                                   output.AppendLine(e.Data)
-                                               End SyncLock
-                                           End Sub
-        App.BeginOutputReadLine()
+    Public Sub New(start As ProcessStartInfo)
+        start.RedirectStandardOutput = True
+        Process = Process.Start(start)
+        AddHandler Process.OutputDataReceived, Sub(s, e)
+                                                   SyncLock output
+                                                       output.AppendLine(e.Data)
+                                                   End SyncLock
+                                               End Sub
+        Process.BeginOutputReadLine()
     End Sub
 
     Public ReadOnly Property Printed As String
@@ -42,32 +35,79 @@ Public Class RunningApp
         End Get
     End Property
 
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Process.HasExited Then Process.Kill()
+        Process.WaitForExit()
+    End Sub
+End Class
+
+' The download host stand-in from stubs/, serving FOLDER/HOST/PATH on a free port of 127.0.0.1.
+Public Class DownloadHost
+    Inherits Running
+
+    Public ReadOnly Port As Integer
+
+    Public Sub New(folder As String)
+        MyBase.New(New ProcessStartInfo("dotnet", {Path.Combine(RunningApp.Root, "stubs/DownloadHost/bin/Debug/net10.0/DownloadHost.dll"), FreePort().ToString(), folder}))
+        Port = CInt(Process.StartInfo.ArgumentList(1))
+        RunningApp.WaitFor(Function() Printed.Contains("Listening"), "download host")
+    End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        FreePort = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+    End Function
+End Class
+
+' The built App.exe under mono, in an empty folder of its own, on an Xvfb display of its own, driven with xdotool as a user would.
+Public Class RunningApp
+    Implements IDisposable
+
+    Public Shared ReadOnly Root As String = FindRoot(AppContext.BaseDirectory)
+    Private Shared displayNumber As Integer = 150
+    Private ReadOnly display As String = ":" & Interlocked.Increment(displayNumber)
+    Private ReadOnly xvfb As Process
+    Public ReadOnly App As Running
+    Public ReadOnly Folder As String = Directory.CreateTempSubdirectory().FullName
+
+    Public Sub New(Optional host As DownloadHost = Nothing)
+        xvfb = Process.Start("Xvfb", display & " -screen 0 1024x768x24")
+        WaitFor(Function() File.Exists("/tmp/.X11-unix/X" & display.Substring(1)), "display " & display)
+        Dim start As New ProcessStartInfo("mono", Path.Combine(Root, "src/bin/Debug/net48/App.exe")) With {.WorkingDirectory = Folder}
+        start.Environment("DISPLAY") = display
+        If host IsNot Nothing Then start.Environment("http_proxy") = "http://127.0.0.1:" & host.Port
+        App = New Running(start)
+    End Sub
+
     ' Runs xdotool on this display and returns what it printed.
     Public Function Xdotool(ParamArray args As String()) As String
-        Dim start As New ProcessStartInfo("xdotool") With {.RedirectStandardOutput = True, .RedirectStandardError = True}
-        For Each arg In args
-            start.ArgumentList.Add(arg)
-        Next
+        Dim start As New ProcessStartInfo("xdotool", args) With {.RedirectStandardOutput = True}
         start.Environment("DISPLAY") = display
         Using tool = Process.Start(start)
-            Dim text = tool.StandardOutput.ReadToEnd()
+            Xdotool = tool.StandardOutput.ReadToEnd().Trim()
             tool.WaitForExit()
-            Return text.Trim()
         End Using
     End Function
 
-    ' The id of the first window whose whole name matches the pattern, once it is shown.
+    ' The id of a shown window whose whole name matches the pattern, once there is one.
     Public Function WaitWindow(pattern As String) As String
         Dim id As String = Nothing
         WaitFor(Function()
-                    id = Xdotool("search", "--onlyvisible", "--name", "^" & pattern & "$").Split(ChrW(10))(0)
+                    id = Shown(pattern)
                     Return id <> ""
                 End Function, "window " & pattern)
         Return id
     End Function
 
-    Public Sub Click(window As String)
-        Xdotool("mousemove", "--window", window, "5", "5", "click", "1")
+    Public Function Shown(pattern As String) As String
+        Return Xdotool("search", "--onlyvisible", "--name", "^" & pattern & "$").Split(ChrW(10))(0)
+    End Function
+
+    ' Clicks at X, Y inside the window.
+    Public Sub Click(window As String, Optional x As Integer = 5, Optional y As Integer = 5)
+        Xdotool("mousemove", "--window", window, x.ToString(), y.ToString(), "click", "1")
     End Sub
 
     Public Shared Sub WaitFor(condition As Func(Of Boolean), what As String)
@@ -86,8 +126,7 @@ Public Class RunningApp
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Not App.HasExited Then App.Kill()
-        App.WaitForExit()
+        App.Dispose()
         xvfb.Kill()
         xvfb.WaitForExit()
     End Sub

@@ -50,4 +50,16 @@ Public Class AppTests
             Assert.False(app.App.Process.HasExited)
         End Using
     End Sub
+
+    <Theory>
+    <InlineData("Twitter", "https://twitter.com/SampleAuthor")>
+    <InlineData("Discord", "https://discordapp.com/invite/SampleInvite")>
+    Public Sub LinkOpensItsPageInTheBrowserAndTheProgramRunsOn(link As String, page As String)
+        Using app As New RunningApp()
+            app.Click(app.WaitWindow(link))
+            RunningApp.WaitFor(Function() app.App.Printed.Contains("opened " & page & vbLf), "browser for " & page)
+            Thread.Sleep(1000)
+            Assert.False(app.App.Process.HasExited)
+        End Using
+    End Sub
 End Class

@@ -77,6 +77,7 @@ Public Class RunningApp
         WaitFor(Function() File.Exists("/tmp/.X11-unix/X" & display.Substring(1)), "display " & display)
         Dim start As New ProcessStartInfo("mono", Path.Combine(Root, "src/bin/Debug/net48/App.exe")) With {.WorkingDirectory = Folder}
         start.Environment("DISPLAY") = display
+        start.Environment("PATH") = Path.Combine(Root, "stubs/web") & ":" & start.Environment("PATH")
         If host IsNot Nothing Then start.Environment("http_proxy") = "http://127.0.0.1:" & host.Port
         App = New Running(start)
     End Sub

@@ -21,8 +21,9 @@ Public Class AppTests
         Dim folder = Directory.CreateTempSubdirectory().FullName
         Dim jar(4095) As Byte
         Random.Shared.NextBytes(jar)
-        Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(folder, JarPath)))
-        File.WriteAllBytes(Path.Combine(folder, JarPath), jar)
+        Dim served = Path.Combine(folder, JarPath)
+        Directory.CreateDirectory(Path.GetDirectoryName(served))
+        File.WriteAllBytes(served, jar)
         Dim saved = Path.Combine(folder, "saved.jar")
         Using host As New DownloadHost(folder), app As New RunningApp(host)
             app.Click(app.WaitWindow("Download"))

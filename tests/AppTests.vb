@@ -33,7 +33,7 @@ Public Class AppTests
             app.Xdotool("key", "Return")
             app.Click(app.WaitWindow("OK"))
             Assert.Equal(jar, File.ReadAllBytes(saved))
-            Assert.Contains("GET http://" & JarPath, host.Printed)
+            RunningApp.WaitFor(Function() host.Printed.Contains("GET http://" & JarPath), "request for the jar")
         End Using
     End Sub
 

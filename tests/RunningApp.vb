@@ -73,8 +73,8 @@ Public Class RunningApp
     Public ReadOnly Folder As String = Directory.CreateTempSubdirectory().FullName
 
     Public Sub New(Optional host As DownloadHost = Nothing)
-        xvfb = Process.Start("Xvfb", display & " -screen 0 1024x768x24")
-        WaitFor(Function() File.Exists("/tmp/.X11-unix/X" & display.Substring(1)), "display " & display)
+        xvfb = Process.Start("Xvfb", display & " -noreset -screen 0 1024x768x24")
+        WaitFor(Function() Xdotool("getdisplaygeometry") <> "", "display " & display)
         Dim start As New ProcessStartInfo("mono", Path.Combine(Root, "src/bin/Debug/net48/App.exe")) With {.WorkingDirectory = Folder}
         start.Environment("DISPLAY") = display
         start.Environment("PATH") = Path.Combine(Root, "stubs/web") & ":" & start.Environment("PATH")

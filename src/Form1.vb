@@ -1,15 +1,19 @@
 Imports System.Net
 
 Public Class Form1
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles DownloadButton.Click
+    Private Async Sub Button1_Click(sender As Object, e As EventArgs) Handles DownloadButton.Click
         TextBox1.Text = "http://files.example/d/sample/onetap.jar"
-        Dim webClient As New WebClient
-        Dim saveFile As New SaveFileDialog
+        Using webClient As New WebClient, saveFile As New SaveFileDialog
 
-        If saveFile.ShowDialog = DialogResult.OK Then
-            webClient.DownloadFile(TextBox1.Text, saveFile.FileName)
-            MessageBox.Show("Put the jar file in your mods.")
-        End If
+            If saveFile.ShowDialog = DialogResult.OK Then
+                Try
+                    IO.File.WriteAllBytes(saveFile.FileName, Await webClient.DownloadDataTaskAsync(TextBox1.Text))
+                    MessageBox.Show("Put the jar file in your mods.")
+                Catch ex As WebException
+                    MessageBox.Show("The jar could not be downloaded: " & ex.Message)
+                End Try
+            End If
+        End Using
 
 
     End Sub

@@ -38,6 +38,20 @@ Public Class AppTests
     End Sub
 
     <Fact>
+    Public Sub DownloadOfAJarTheHostLacksSaysSoAndTheProgramRunsOn()
+        Using host As New DownloadHost(Directory.CreateTempSubdirectory().FullName), app As New RunningApp(host)
+            app.Click(app.WaitWindow("Download"))
+            app.Click(app.WaitWindow("Save As"), 309, 336)
+            app.Xdotool("type", "--delay", "20", Path.Combine(app.Folder, "saved.jar"))
+            app.Xdotool("key", "Return")
+            app.Click(app.WaitWindow("OK"))
+            RunningApp.WaitFor(Function() host.Printed.Contains("GET http://" & JarPath), "request for the jar")
+            Assert.Empty(Directory.GetFileSystemEntries(app.Folder))
+            Assert.False(app.App.Process.HasExited)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelInTheSaveDialogWritesNoFileAndAsksTheHostNothing()
         Using host As New DownloadHost(Directory.CreateTempSubdirectory().FullName), app As New RunningApp(host)
             app.Click(app.WaitWindow("Download"))

@@ -77,6 +77,8 @@ Public Class RunningApp
         WaitFor(Function() Xdotool("getdisplaygeometry") <> "", "display " & display)
         Dim start As New ProcessStartInfo("mono", Path.Combine(Root, "src/bin/Debug/net48/App.exe")) With {.WorkingDirectory = Folder}
         start.Environment("DISPLAY") = display
+        ' A home of its own, so that the save dialog opens where and as on a new machine, whatever earlier runs chose.
+        start.Environment("HOME") = Directory.CreateTempSubdirectory().FullName
         start.Environment("PATH") = Path.Combine(Root, "stubs/web") & ":" & start.Environment("PATH")
         If host IsNot Nothing Then start.Environment("http_proxy") = "http://127.0.0.1:" & host.Port
         App = New Running(start)

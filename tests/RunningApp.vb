@@ -108,6 +108,15 @@ Public Class RunningApp
         Return Xdotool("search", "--onlyvisible", "--name", "^" & pattern & "$").Split(ChrW(10))(0)
     End Function
 
+    ' Clicks Download and saves into the path, typed in the save dialog.
+    Public Sub DownloadInto(saved As String)
+        Click(WaitWindow("Download"))
+        ' The File name box, clicked into first: without a window manager nothing gives it focus.
+        Click(WaitWindow("Save As"), 309, 336)
+        Xdotool("type", "--delay", "20", saved)
+        Xdotool("key", "Return")
+    End Sub
+
     ' Clicks at X, Y inside the window.
     Public Sub Click(window As String, Optional x As Integer = 5, Optional y As Integer = 5)
         Xdotool("mousemove", "--window", window, x.ToString(), y.ToString(), "click", "1")

@@ -1,7 +1,7 @@
 Imports System.Net
 
 Public Class Form1
-    Private Async Sub Button1_Click(sender As Object, e As EventArgs) Handles DownloadButton.Click
+    Private Async Sub DownloadButton_Click(sender As Object, e As EventArgs) Handles DownloadButton.Click
         TextBox1.Text = "http://files.example/d/sample/onetap.jar"
         Using webClient As New WebClient, saveFile As New SaveFileDialog
 
@@ -18,7 +18,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles TwitterLinkLabel.LinkClicked
+    Private Sub TwitterLinkLabel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles TwitterLinkLabel.LinkClicked
         Process.Start("https://twitter.com/SampleAuthor")
     End Sub
 

@@ -30,7 +30,7 @@ Partial Class Form1
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.TwitterLinkLabel = New System.Windows.Forms.LinkLabel()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.DiscordLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.SuspendLayout()
         '
         'DownloadButton
@@ -100,16 +100,16 @@ Partial Class Form1
         Me.TwitterLinkLabel.TabStop = True
         Me.TwitterLinkLabel.Text = "Twitter"
         '
-        'LinkLabel1
+        'DiscordLinkLabel
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Minecraft", 23.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(275, 143)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(137, 37)
-        Me.LinkLabel1.TabIndex = 7
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Discord"
+        Me.DiscordLinkLabel.AutoSize = True
+        Me.DiscordLinkLabel.Font = New System.Drawing.Font("Minecraft", 23.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DiscordLinkLabel.Location = New System.Drawing.Point(275, 143)
+        Me.DiscordLinkLabel.Name = "DiscordLinkLabel"
+        Me.DiscordLinkLabel.Size = New System.Drawing.Size(137, 37)
+        Me.DiscordLinkLabel.TabIndex = 7
+        Me.DiscordLinkLabel.TabStop = True
+        Me.DiscordLinkLabel.Text = "Discord"
         '
         'Form1
         '
@@ -117,7 +117,7 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.ActiveCaption
         Me.ClientSize = New System.Drawing.Size(408, 180)
-        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.DiscordLinkLabel)
         Me.Controls.Add(Me.TwitterLinkLabel)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.Label3)
@@ -140,5 +140,5 @@ Partial Class Form1
     Friend WithEvents Label3 As Label
     Friend WithEvents Label4 As Label
     Friend WithEvents TwitterLinkLabel As LinkLabel
-    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents DiscordLinkLabel As LinkLabel
 End Class

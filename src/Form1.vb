@@ -26,7 +26,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked_1(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub DiscordLinkLabel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles DiscordLinkLabel.LinkClicked
         Process.Start("https://discordapp.com/invite/SampleInvite")
     End Sub
 
